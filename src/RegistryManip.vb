@@ -105,7 +105,7 @@ Module RegistryManip
                     ' over.
                     If rkPastSection.GetValue(sSettingName) <> sPath2016 And rkPastSection.GetValue(sSettingName) <> sPath2016_x86 Then
 
-                        rkNewSect2.SetValue(sSettingName, rkPastSection.GetValue(sSettingName))
+                        rkNewSect2.SetValue("txtTemplateLoc", rkPastSection.GetValue(sSettingName))
 
                     End If
 

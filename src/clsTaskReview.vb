@@ -12,7 +12,7 @@ Public Class clsTaskReview
         frm.ShowDialog()
         ' Reached only after the modal window closes.
         If objProject IsNot Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objProject)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objProject) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objProject)
             objProject = Nothing
         End If
 

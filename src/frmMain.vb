@@ -200,10 +200,11 @@ Error_Handler:
         'get last report type selection
 160:    iOptRptType = WorkingProfile.optRptType
 
-        'mark selected report type
-170:    For Each ctl In Me.Controls
+        'mark selected report type; the Slipped Activities sub-options sit in their own group box
+170:    For Each ctl In grpReportType.Controls.Cast(Of Control).Concat(grpSubSlippedAct.Controls.Cast(Of Control))
 180:        If Microsoft.VisualBasic.Left(ctl.Name, 4) = "rbtn" AndAlso CInt(ctl.Tag) = iOptRptType Then
 190:            rbtn = CType(ctl, RadioButton)
+195:            If rbtn.Parent Is grpSubSlippedAct Then rbtnSlippedActs.Checked = True
 200:            rbtn.Checked = True
 210:        End If
 220:    Next
@@ -243,7 +244,7 @@ Error_Handler:
         sMilesVersion = "NA"
         For Each s In st.GetSubKeyNames
 
-            If s = "Milestones" Then
+            If LCase(s) = "milestones" Then
                 isMilesProInstalled = True
             End If
 
@@ -659,6 +660,9 @@ Error_Handler:
         If Not btnRefreshTempCols.IsDisposed Then
             btnRefreshTempCols.Enabled = True
         End If
+    End Sub
+
+    Private Sub btnRun_Click(sender As Object, e As EventArgs)
     End Sub
 
     Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click

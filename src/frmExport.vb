@@ -1,0 +1,3 @@
+Public Class frmExport
+    Inherits Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmSettings
+    Inherits Form
+End Class
