@@ -521,11 +521,13 @@ Error_Handler:
     End Function
 
     ''' <summary>
-    ''' Persists the choice to the profile before the template options are reloaded from it.
+    ''' Persists the choice to the profile and the registry before the template options are reloaded
+    ''' from it.
     ''' </summary>
     Private Sub SetReportType(ByVal iReportType As Integer)
         iOptRptType = iReportType
         WorkingProfile.optRptType = iOptRptType
+        WorkingProfile.SaveReportOptions()
         'Reload the template options (depending on selected report )
         Populate_Template_Options()
     End Sub
