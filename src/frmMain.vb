@@ -664,7 +664,228 @@ Error_Handler:
         End If
     End Sub
 
+    ''' <summary>
+    ''' Picks the tasks of the active project by the report's rule, writes the calculated float, the
+    ''' hand-offs and the pick flag back into the project, and puts the picked tasks, sorted as
+    ''' chosen, into a Milestones chart built from the template, saved in the profile's save folder.
+    ''' </summary>
     Private Sub btnRun_Click(sender As Object, e As EventArgs)
+10:     On Error GoTo Error_Handler
+
+        Dim iCntr As Integer
+        Dim iCol As Integer
+        Dim iRow As Integer
+        Dim iCmp As Integer
+        Dim oTask As Task
+        Dim oSucc As Task
+        Dim dStatus As Date
+        Dim dLA As Date
+        Dim dFinish As Date
+        Dim sBaseline As String
+        Dim sActual As String
+        Dim sIPT As String
+        Dim sFloat As String
+        Dim sHandoffs As String
+        Dim sSucc As Object
+        Dim sA As String
+        Dim sB As String
+        Dim sChart As String
+        Dim bPick As Boolean
+        Dim bNewTemplate As Boolean
+        Dim sRow() As String
+        Dim lstRows As New List(Of String())
+        Dim iSortCol(3) As Integer
+        Dim iSortType(3) As Integer
+        Dim cbSort As ComboBox
+        Dim oMilesApp
+
+20:     iOptRptType = GetSelectedReport()
+30:     If iOptRptType = -1 Then
+40:         ShowMessage("You must select a report type")
+50:         Exit Sub
+60:     End If
+
+        'copy the window's choices into the profile
+70:     WorkingProfile.optRptType = iOptRptType
+80:     WorkingProfile.txtLADate = txtLADate.Text
+90:     WorkingProfile.cbTemplate = cbTemplate.Text
+100:    For iCntr = 1 To 3
+110:        WorkingProfile.cbSortField(iCntr) = CType(grpTemplateOpts.Controls("cbSortField" & iCntr), ComboBox).SelectedIndex
+120:        WorkingProfile(iCntr) = CType(grpTemplateOpts.Controls("cbSortType" & iCntr), ComboBox).SelectedIndex
+130:    Next iCntr
+140:    WorkingProfile.cbSortOrder = cbSortOrder.SelectedIndex
+
+150:    If Not WorkingProfile.LADateIsValid() Then
+160:        ShowMessage("You must enter a valid look to/from date for this report")
+170:        Exit Sub
+180:    End If
+
+190:    If cbTemplate.Text = "Please Select the Template to Use" Then
+200:        ShowMessage("You must select a template file to use for the report")
+210:        Exit Sub
+220:    End If
+230:    bNewTemplate = sMilesTemplate <> WorkingProfile.txtTemplateLoc & "\" & cbTemplate.Text & ".MTP"
+240:    sMilesTemplate = WorkingProfile.txtTemplateLoc & "\" & cbTemplate.Text & ".MTP"
+250:    sReportName = cbTemplate.Text
+260:    If Not File.Exists(sMilesTemplate) Then
+270:        ShowMessage("Cannot find Milestone template " & sMilesTemplate)
+280:        Exit Sub
+290:    End If
+
+300:    If Not bMilesInstalled Then
+310:        ShowMessage("Milestones Professional was not detected. Milestones must be installed to create charts.")
+320:        Exit Sub
+330:    End If
+
+        'validates the settings and sets the field IDs
+340:    If Not WorkingProfile.CheckSettings() Then Exit Sub
+350:    WorkingProfile.SaveReportOptions()
+
+        'read the template's columns unless vColumns already holds them
+360:    If vColumns Is Nothing Or bNewTemplate Then
+370:        If Not GetandCheck_Template_Fields() Then Exit Sub
+380:    End If
+390:    For iCntr = 1 To 3
+400:        cbSort = CType(grpTemplateOpts.Controls("cbSortField" & iCntr), ComboBox)
+410:        If cbSort.SelectedIndex > 0 Then iSortCol(iCntr) = GetItemData(cbSort, cbSort.SelectedIndex)
+430:        iSortType(iCntr) = CType(grpTemplateOpts.Controls("cbSortType" & iCntr), ComboBox).SelectedIndex
+440:    Next iCntr
+
+450:    dStatus = CDate(objProject.ActiveProject.StatusDate)
+460:    If IsDate(txtLADate.Text) Then
+470:        dLA = CDate(txtLADate.Text)
+480:    Else
+490:        dLA = dStatus
+500:    End If
+
+510:    For Each oTask In objProject.ActiveProject.Tasks
+520:        If oTask Is Nothing Then Continue For
+530:        bPick = False
+540:        sIPT = oTask.GetField(iIPTFieldID)
+550:        If Not oTask.Summary And (txtRunIPT.Text = "" Or sIPT = txtRunIPT.Text) Then
+560:            dFinish = CDate(oTask.GetField(objProject.FieldNameToFieldConstant("Finish", PjFieldType.pjTask)))
+570:            sBaseline = oTask.GetField(objProject.FieldNameToFieldConstant("Baseline Finish", PjFieldType.pjTask))
+580:            sActual = oTask.GetField(objProject.FieldNameToFieldConstant("Actual Finish", PjFieldType.pjTask))
+
+                'hand-offs: the other IPTs among the task's successors
+590:            sHandoffs = ""
+600:            For Each sSucc In Split(oTask.GetField(objProject.FieldNameToFieldConstant("Successors", PjFieldType.pjTask)), ",")
+610:                If Val(sSucc) > 0 Then
+620:                    oSucc = objProject.ActiveProject.Tasks(CInt(Val(sSucc)))
+630:                    If oSucc.GetField(iIPTFieldID) <> sIPT And InStr(", " & sHandoffs & ", ", ", " & oSucc.GetField(iIPTFieldID) & ", ") = 0 Then
+640:                        sHandoffs = sHandoffs & IIf(sHandoffs = "", "", ", ") & oSucc.GetField(iIPTFieldID)
+650:                    End If
+660:                End If
+670:            Next sSucc
+
+680:            If Val(oTask.GetField(objProject.FieldNameToFieldConstant("% Complete", PjFieldType.pjTask))) < 100 Then
+690:                Select Case iOptRptType
+                        Case 1 'slipped from status date
+700:                        bPick = IsDate(sBaseline) AndAlso CDate(sBaseline) <= dStatus And dFinish > CDate(sBaseline)
+                        Case 2 'slipped including look ahead
+710:                        bPick = IsDate(sBaseline) AndAlso CDate(sBaseline) <= dLA And dFinish > CDate(sBaseline)
+                        Case 3 'look ahead
+720:                        sA = oTask.GetField(objProject.FieldNameToFieldConstant("Start", PjFieldType.pjTask))
+730:                        bPick = (CDate(sA) >= dStatus And CDate(sA) <= dLA) Or (dFinish >= dStatus And dFinish <= dLA)
+                        Case 5 'interfaces
+740:                        bPick = dFinish <= dLA And sHandoffs <> ""
+                        Case 6 'tasks at risk
+750:                        bPick = Val(oTask.GetField(objProject.FieldNameToFieldConstant(sProgressType, PjFieldType.pjTask))) - Val(oTask.GetField(iCAMPercFieldID)) > CInt(sTARThresh)
+760:                End Select
+770:            ElseIf iOptRptType = 4 Then 'completed from the look to/from date
+780:                bPick = IsDate(sActual) AndAlso CDate(sActual) >= dLA And CDate(sActual) <= dStatus
+790:            End If
+800:        End If
+
+810:        oTask.SetField(iEmptyNumberFieldID, IIf(bPick, "1", "0"))
+820:        If bPick Then
+                'calculated float: days from Finish to the target date
+830:            sFloat = ""
+840:            If IsDate(oTask.GetField(objProject.FieldNameToFieldConstant(sTargetField, PjFieldType.pjTask))) Then
+850:                sFloat = CStr(DateDiff(DateInterval.Day, dFinish, CDate(oTask.GetField(objProject.FieldNameToFieldConstant(sTargetField, PjFieldType.pjTask)))))
+860:            End If
+870:            oTask.SetField(iFloatFieldID, sFloat)
+880:            oTask.SetField(iEmptyTextFieldID, sHandoffs)
+
+                'the chart row: name, start, finish and the text of each template column
+890:            ReDim sRow(22)
+900:            sRow(0) = oTask.GetField(objProject.FieldNameToFieldConstant("Name", PjFieldType.pjTask))
+910:            sRow(1) = oTask.GetField(objProject.FieldNameToFieldConstant("Start", PjFieldType.pjTask))
+920:            sRow(2) = oTask.GetField(objProject.FieldNameToFieldConstant("Finish", PjFieldType.pjTask))
+930:            For iCol = 1 To 20
+940:                If vColumns(iCol, 1) = "standard" Then
+950:                    sRow(iCol + 2) = oTask.GetField(vColumns(iCol, 2))
+960:                ElseIf vColumns(iCol, 0) = "TRFloat" Then
+970:                    sRow(iCol + 2) = sFloat
+980:                ElseIf vColumns(iCol, 0) = "TRHandoff" Then
+990:                    sRow(iCol + 2) = sHandoffs
+1000:               ElseIf vColumns(iCol, 0) = "TRImpact" And sFloat <> "" Then
+1010:                   sRow(iCol + 2) = IIf(Val(sFloat) < iPMThreshold, "Yes", "")
+1020:               Else
+1030:                   sRow(iCol + 2) = ""
+1040:               End If
+1050:           Next iCol
+1060:           lstRows.Add(sRow)
+1070:       End If
+1080:   Next oTask
+
+1090:   If lstRows.Count = 0 Then
+1100:       tsslStatus.Text = "No tasks found for the report"
+1110:       ShowMessage("No tasks were found for the selected report.")
+1120:       Exit Sub
+1130:   End If
+
+        'insertion sort by up to three columns, each compared as Text, Numeric, Currency or Date
+1140:   For iRow = 1 To lstRows.Count - 1
+1150:       sRow = lstRows(iRow)
+1160:       iCol = iRow - 1
+1170:       Do While iCol >= 0
+1180:           iCmp = 0
+1190:           For iCntr = 1 To 3
+1200:               If iCmp = 0 And iSortCol(iCntr) > 0 Then
+1210:                   sA = lstRows(iCol)(iSortCol(iCntr) + 2)
+1220:                   sB = sRow(iSortCol(iCntr) + 2)
+1230:                   Select Case iSortType(iCntr)
+                            Case 1, 2
+1240:                           iCmp = Math.Sign(If(IsNumeric(sA), CDbl(sA), 0) - If(IsNumeric(sB), CDbl(sB), 0))
+                            Case 3
+1250:                           iCmp = Date.Compare(If(IsDate(sA), CDate(sA), Date.MinValue), If(IsDate(sB), CDate(sB), Date.MinValue))
+                            Case Else
+1260:                           iCmp = StrComp(sA, sB, CompareMethod.Text)
+1270:                   End Select
+1280:               End If
+1290:           Next iCntr
+1300:           If cbSortOrder.SelectedIndex = 0 Then iCmp = -iCmp 'Descending
+1310:           If iCmp <= 0 Then Exit Do
+1320:           lstRows(iCol + 1) = lstRows(iCol)
+1330:           iCol = iCol - 1
+1340:       Loop
+1350:       lstRows(iCol + 1) = sRow
+1360:   Next iRow
+
+1370:   sChart = sSaveLocation & "\" & sReportName & " " & Format(dStatus, "yyyy-MM-dd") & sMilesVersion
+1380:   oMilesApp = CreateObject("Milestones")
+1390:   With oMilesApp
+1400:       .Use20Columns()
+1410:       .Template(sMilesTemplate)
+1420:       For iRow = 0 To lstRows.Count - 1
+1430:           .AddTask(iRow + 1, lstRows(iRow)(0), lstRows(iRow)(1), lstRows(iRow)(2))
+1440:           For iCol = 1 To 20
+1450:               If lstRows(iRow)(iCol + 2) <> "" Then .SetColumnText(iRow + 1, iCol, lstRows(iRow)(iCol + 2))
+1460:           Next iCol
+1470:       Next iRow
+1480:       .SaveAs(sChart)
+1490:       .Close("NoSave")
+1500:   End With
+        oMilesApp = Nothing
+
+1510:   tsslStatus.Text = lstRows.Count & " tasks written to " & sChart
+
+1520:   On Error GoTo 0
+1530:   Exit Sub
+
+Error_Handler:
+1540:   ShowError(Erl(), Err.Number & "-" & Err.Description, "btnRun_Click", "frmMain", "")
     End Sub
 
     Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click
