@@ -687,6 +687,8 @@ Error_Handler:
         Dim sFloat As String
         Dim sHandoffs As String
         Dim sSucc As Object
+        Dim sTarget As String
+        Dim iStartID, iFinishID, iBaselineID, iActualID, iSuccessorsID, iPercentID, iNameID As Integer
         Dim sA As String
         Dim sB As String
         Dim sChart As String
@@ -758,18 +760,27 @@ Error_Handler:
 490:        dLA = dStatus
 500:    End If
 
+        'the standard fields the rules read
+501:    iStartID = objProject.FieldNameToFieldConstant("Start", PjFieldType.pjTask)
+502:    iFinishID = objProject.FieldNameToFieldConstant("Finish", PjFieldType.pjTask)
+503:    iBaselineID = objProject.FieldNameToFieldConstant("Baseline Finish", PjFieldType.pjTask)
+504:    iActualID = objProject.FieldNameToFieldConstant("Actual Finish", PjFieldType.pjTask)
+505:    iSuccessorsID = objProject.FieldNameToFieldConstant("Successors", PjFieldType.pjTask)
+506:    iPercentID = objProject.FieldNameToFieldConstant("% Complete", PjFieldType.pjTask)
+507:    iNameID = objProject.FieldNameToFieldConstant("Name", PjFieldType.pjTask)
+
 510:    For Each oTask In objProject.ActiveProject.Tasks
 520:        If oTask Is Nothing Then Continue For
 530:        bPick = False
 540:        sIPT = oTask.GetField(iIPTFieldID)
 550:        If Not oTask.Summary And (txtRunIPT.Text = "" Or sIPT = txtRunIPT.Text) Then
-560:            dFinish = CDate(oTask.GetField(objProject.FieldNameToFieldConstant("Finish", PjFieldType.pjTask)))
-570:            sBaseline = oTask.GetField(objProject.FieldNameToFieldConstant("Baseline Finish", PjFieldType.pjTask))
-580:            sActual = oTask.GetField(objProject.FieldNameToFieldConstant("Actual Finish", PjFieldType.pjTask))
+560:            dFinish = CDate(oTask.GetField(iFinishID))
+570:            sBaseline = oTask.GetField(iBaselineID)
+580:            sActual = oTask.GetField(iActualID)
 
                 'hand-offs: the other IPTs among the task's successors
 590:            sHandoffs = ""
-600:            For Each sSucc In Split(oTask.GetField(objProject.FieldNameToFieldConstant("Successors", PjFieldType.pjTask)), ",")
+600:            For Each sSucc In Split(oTask.GetField(iSuccessorsID), ",")
 610:                If Val(sSucc) > 0 Then
 620:                    oSucc = objProject.ActiveProject.Tasks(CInt(Val(sSucc)))
 630:                    If oSucc.GetField(iIPTFieldID) <> sIPT And InStr(", " & sHandoffs & ", ", ", " & oSucc.GetField(iIPTFieldID) & ", ") = 0 Then
@@ -778,14 +789,14 @@ Error_Handler:
 660:                End If
 670:            Next sSucc
 
-680:            If Val(oTask.GetField(objProject.FieldNameToFieldConstant("% Complete", PjFieldType.pjTask))) < 100 Then
+680:            If Val(oTask.GetField(iPercentID)) < 100 Then
 690:                Select Case iOptRptType
                         Case 1 'slipped from status date
 700:                        bPick = IsDate(sBaseline) AndAlso CDate(sBaseline) <= dStatus And dFinish > CDate(sBaseline)
                         Case 2 'slipped including look ahead
 710:                        bPick = IsDate(sBaseline) AndAlso CDate(sBaseline) <= dLA And dFinish > CDate(sBaseline)
                         Case 3 'look ahead
-720:                        sA = oTask.GetField(objProject.FieldNameToFieldConstant("Start", PjFieldType.pjTask))
+720:                        sA = oTask.GetField(iStartID)
 730:                        bPick = (CDate(sA) >= dStatus And CDate(sA) <= dLA) Or (dFinish >= dStatus And dFinish <= dLA)
                         Case 5 'interfaces
 740:                        bPick = dFinish <= dLA And sHandoffs <> ""
@@ -801,17 +812,18 @@ Error_Handler:
 820:        If bPick Then
                 'calculated float: days from Finish to the target date
 830:            sFloat = ""
-840:            If IsDate(oTask.GetField(objProject.FieldNameToFieldConstant(sTargetField, PjFieldType.pjTask))) Then
-850:                sFloat = CStr(DateDiff(DateInterval.Day, dFinish, CDate(oTask.GetField(objProject.FieldNameToFieldConstant(sTargetField, PjFieldType.pjTask)))))
+835:            sTarget = oTask.GetField(objProject.FieldNameToFieldConstant(sTargetField, PjFieldType.pjTask))
+840:            If IsDate(sTarget) Then
+850:                sFloat = CStr(DateDiff(DateInterval.Day, dFinish, CDate(sTarget)))
 860:            End If
 870:            oTask.SetField(iFloatFieldID, sFloat)
 880:            oTask.SetField(iEmptyTextFieldID, sHandoffs)
 
                 'the chart row: name, start, finish and the text of each template column
 890:            ReDim sRow(22)
-900:            sRow(0) = oTask.GetField(objProject.FieldNameToFieldConstant("Name", PjFieldType.pjTask))
-910:            sRow(1) = oTask.GetField(objProject.FieldNameToFieldConstant("Start", PjFieldType.pjTask))
-920:            sRow(2) = oTask.GetField(objProject.FieldNameToFieldConstant("Finish", PjFieldType.pjTask))
+900:            sRow(0) = oTask.GetField(iNameID)
+910:            sRow(1) = oTask.GetField(iStartID)
+920:            sRow(2) = oTask.GetField(iFinishID)
 930:            For iCol = 1 To 20
 940:                If vColumns(iCol, 1) = "standard" Then
 950:                    sRow(iCol + 2) = oTask.GetField(vColumns(iCol, 2))
