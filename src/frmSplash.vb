@@ -18,6 +18,7 @@ Public Class frmSplash
 
         Refresh()
         frmM.ShowDialog(Me)
+        frmM.Dispose()
         Close()
     End Sub
 

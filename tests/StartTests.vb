@@ -47,12 +47,13 @@ Public Class StartTests
     <Fact>
     Public Sub FileExit_ClosesTheMainWindow()
         ResetRegistry()
-        Dim closed As Boolean
+        Dim closing As Boolean, closedByExit As Boolean
         RunAddin(OpenProject(SampleProject), Sub(f)
-                                                  AddHandler f.FormClosing, Sub() closed = True
+                                                  AddHandler f.FormClosing, Sub() closing = True
                                                   f.ExitToolStripMenuItem.PerformClick()
+                                                  closedByExit = closing
                                               End Sub)
-        Assert.True(closed)
+        Assert.True(closedByExit)
     End Sub
 
 End Class
