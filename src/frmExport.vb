@@ -14,12 +14,18 @@ Public Class frmExport
     ''' Milestones chart extension.
     ''' </summary>
     Private Sub ListCharts()
-        lstCharts.Items.Clear()
-        If Directory.Exists(txtLookIn.Text) Then
-            For Each sFile As String In Directory.GetFiles(txtLookIn.Text, "*", IIf(chkSubDir.Checked, SearchOption.AllDirectories, SearchOption.TopDirectoryOnly))
-                If sFile.EndsWith(sMilesVersion, StringComparison.OrdinalIgnoreCase) Then lstCharts.Items.Add(sFile)
-            Next
-        End If
+10:     On Error GoTo Error_Handler
+
+20:     lstCharts.Items.Clear()
+30:     If Directory.Exists(txtLookIn.Text) Then
+40:         For Each sFile As String In Directory.GetFiles(txtLookIn.Text, "*", IIf(chkSubDir.Checked, SearchOption.AllDirectories, SearchOption.TopDirectoryOnly))
+50:             If sFile.EndsWith(sMilesVersion, StringComparison.OrdinalIgnoreCase) Then lstCharts.Items.Add(sFile)
+60:         Next
+70:     End If
+80:     Exit Sub
+
+Error_Handler:
+90:     ShowError(Erl(), Err.Number & "-" & Err.Description, "ListCharts", "frmExport", "")
     End Sub
 
     Private Sub txtLookIn_TextChanged(sender As Object, e As EventArgs) Handles txtLookIn.TextChanged, chkSubDir.CheckedChanged
