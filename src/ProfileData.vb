@@ -86,9 +86,9 @@ Public Class ProfileData
         Dim bValid As Boolean
 
 
-        ' And binds tighter than Or, so this reads as type 2, or type 0 without optSA = 1. Every
+        ' And binds tighter than Or, so this reads as type 1, or type 0 without optSA = 1. Every
         ' other case needs a date that IsDate accepts.
-        If optRptType = 2 Or optRptType = 0 And optSA <> 1 Then
+        If optRptType = 1 Or optRptType = 0 And optSA <> 1 Then
             bValid = True
         Else
             bValid = CBool(IsDate(txtLADate))

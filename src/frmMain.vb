@@ -546,13 +546,15 @@ Error_Handler:
 
     ''' <summary>
     ''' Runs on both check and uncheck. The sub-options live in their own group box, so checking
-    ''' rbtnStatDate here does not clear the top-level choice. It does fire
-    ''' rbtnStatDate_CheckedChanged when that option was not already checked.
+    ''' rbtnStatDate here does not clear the top-level choice. It fires
+    ''' rbtnStatDate_CheckedChanged only when that option was not already checked; otherwise the
+    ''' report type is set here.
     ''' </summary>
     Private Sub rbtnSlippedActs_CheckedChanged(sender As Object, e As EventArgs) Handles rbtnSlippedActs.CheckedChanged
         Dim rbtn As RadioButton = Nothing
         grpSubSlippedAct.Enabled = rbtnSlippedActs.Checked
         rbtn = CType(grpSubSlippedAct.Controls("rbtnStatDate"), RadioButton)
+        If rbtnSlippedActs.Checked And rbtn.Checked Then SetReportType(rbtn.Tag)
         rbtn.Checked = True
     End Sub
 

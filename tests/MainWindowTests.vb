@@ -42,6 +42,12 @@ Public Class MainWindowTests
         Assert.True(slipped)
         Assert.True(incLA)
         Assert.Equal("2", ReadSetting("Profiles\Default Profile", "optRptType"))
+
+        RunAddin(OpenProject(SampleProject), Sub(f)
+                                                  f.rbtnLookAhead.Checked = True
+                                                  f.rbtnSlippedActs.Checked = True
+                                              End Sub)
+        Assert.Equal("1", ReadSetting("Profiles\Default Profile", "optRptType"))
     End Sub
 
     <Fact>

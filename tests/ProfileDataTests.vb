@@ -44,9 +44,9 @@ Public Class ProfileDataTests
         CheckForPastProfs()
         Dim oProfile As New ProfileData()
         oProfile.txtLADate = ""
-        oProfile.optRptType = 2
+        oProfile.optRptType = 1
         Assert.True(oProfile.LADateIsValid())
-        oProfile.optRptType = 3
+        oProfile.optRptType = 2
         Assert.False(oProfile.LADateIsValid())
         oProfile.txtLADate = "2026-04-01"
         Assert.True(oProfile.LADateIsValid())
