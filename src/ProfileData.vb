@@ -110,7 +110,8 @@ Public Class ProfileData
         ' of being reloaded. Save then writes them under the new name.
         mvarProfileName = NewName
 
-        oProfilesKey.CreateSubKey(NewName)
+        oProfilesKey.CreateSubKey(NewName).Close()
+        oProfilesKey.Close()
 
         RegistryManip.SaveRegSetting("Options", "DefaultProfile", NewName)
 
@@ -140,6 +141,8 @@ Public Class ProfileData
         Else
             Delete = "You cannot delete the default profile"
         End If
+
+        objParentKey.Close()
     End Function
 
     Public Sub Retrieve()

@@ -29,11 +29,11 @@ Module RegistryManip
 
             rkTestKey = rkTestKey.CreateSubKey("TaskReview2020")
 
-            rkTestKey.CreateSubKey("Options")
+            rkTestKey.CreateSubKey("Options").Close()
 
             rkTestKey = rkTestKey.CreateSubKey("Profiles")
 
-            rkTestKey.CreateSubKey("Default Profile")
+            rkTestKey.CreateSubKey("Default Profile").Close()
 
             rkTestKey = Nothing
 
@@ -90,7 +90,7 @@ Module RegistryManip
         For Each sKey In rkOld.GetSubKeyNames
 
             rkPastSection = rkOld.OpenSubKey(sKey)
-            rkNew.CreateSubKey(sKey)
+            rkNew.CreateSubKey(sKey).Close()
             rkNewSect2 = rkNew.OpenSubKey(sKey, True)
 
             For Each sSettingName In rkPastSection.GetValueNames
@@ -122,10 +122,15 @@ Module RegistryManip
 
                             sVal = "True"
 
+                        ElseIf rkPastSection.GetValue(sSettingName) = "True" Or rkPastSection.GetValue(sSettingName) = "False" Then
+
+                            ' Already stored as True/False, so kept as it is.
+                            sVal = rkPastSection.GetValue(sSettingName)
+
                         Else
 
-                            ' Values other than "0" or "1" become empty, which GetRegSetting reads
-                            ' as not found, so the caller's default is used.
+                            ' Other values become empty, which GetRegSetting reads as not found,
+                            ' so the caller's default is used.
                             sVal = ""
 
                         End If
@@ -147,6 +152,9 @@ Module RegistryManip
             rkNewSect2.Close()
 
         Next
+
+        rkNew.Close()
+        rkOld.Close()
 
         rkNew = Registry.CurrentUser.OpenSubKey("Software\OBTEREL\TaskReview2020\Options", True)
 
@@ -210,6 +218,8 @@ Module RegistryManip
                 sValue = sNotFound
 
             End If
+
+            rkSubKey.Close()
 
         End If
 

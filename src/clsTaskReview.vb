@@ -10,6 +10,7 @@ Public Class clsTaskReview
         End If
         CheckForPastProfs()
         frm.ShowDialog()
+        frm.Dispose()
         ' Reached only after the modal window closes.
         If objProject IsNot Nothing Then
             If System.Runtime.InteropServices.Marshal.IsComObject(objProject) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objProject)

@@ -268,10 +268,11 @@ Error_Handler:
             End Select
         Next
 
-        ' Installed but with none of the listed extensions counts as too old, and the function
-        ' then returns False.
+        st.Close()
+
+        ' Installed but with none of the listed extensions counts as too old; the function still
+        ' returns True, so the caller tells the user the version is too old.
         If isMilesProInstalled = True And sMilesVersion = "NA" Then
-            isMilesProInstalled = False
             sMilesVersion = "TOO OLD"
         End If
     End Function
@@ -493,6 +494,7 @@ End Sub
 Error_Handler:
 650:    GetandCheck_Template_Fields = False
 660:    ShowError(Erl(), Err.Number & "-" & Err.Description, "GetandCheck_Template_Fields", "frmMain", "")
+670:    If oMilesApp IsNot Nothing Then oMilesApp.Close("NoSave")
     End Function
 
     ''' <summary>
@@ -900,6 +902,7 @@ Error_Handler:
 
 Error_Handler:
 1540:   ShowError(Erl(), Err.Number & "-" & Err.Description, "btnRun_Click", "frmMain", "")
+1550:   If oMilesApp IsNot Nothing Then oMilesApp.Close("NoSave")
     End Sub
 
     Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click

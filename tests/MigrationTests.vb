@@ -14,6 +14,7 @@ Public Class MigrationTests
         StoreOld("TaskReview", "Profiles\Default Profile", "fldTemplateLocation", sOldTemplates)
         StoreOld("TaskReview", "Profiles\Default Profile", "optMD", "1")
         StoreOld("TaskReview", "Profiles\Default Profile", "optPD", "0")
+        StoreOld("TaskReview", "Profiles\Default Profile", "optTaskMS", "False")
         StoreOld("TaskReview", "Profiles\Default Profile", "cbIPTField", "Text2")
         StoreOld("TaskReview", "Options", "0to10MonthBuffer", "3")
 
@@ -23,6 +24,7 @@ Public Class MigrationTests
         Assert.Contains("Old Chart", templates)
         Assert.Equal("True", ReadSetting("Profiles\Default Profile", "optMD"))
         Assert.Equal("False", ReadSetting("Profiles\Default Profile", "optPD"))
+        Assert.Equal("False", ReadSetting("Profiles\Default Profile", "optTaskMS"))
         Assert.Equal("Text2", ReadSetting("Profiles\Default Profile", "cbIPTField"))
         Assert.Equal("3", ReadSetting("Options", "0to10MonthBuffer"))
     End Sub
