@@ -73,6 +73,7 @@ Error_Handler:
 
 Error_Handler:
 200:    ShowError(Erl(), Err.Number & "-" & Err.Description, "btnExport_Click", "frmExport", "")
+210:    If oPPApp IsNot Nothing Then oPPApp.Quit()
     End Sub
 
     Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
