@@ -62,50 +62,50 @@ Module RegistryManip
 
     Private Sub CopyPastProfiles(ByVal sVersion As String)
 
-        Dim sPath2013 As String = ""
-        Dim sPath2016 As String
-        Dim sPath2016_x86 As String
+        Dim sOldPath As String = ""
+        Dim sOldDefaultTemplates As String
+        Dim sOldDefaultTemplates_x86 As String
         Dim sKey As String
         Dim rkNew, rkOld, rkPastSection As RegistryKey
         Dim sSettingName As String
-        Dim rkNewSect2 As RegistryKey
+        Dim rkNewSection As RegistryKey
         Dim sVal As String
 
         rkNew = Registry.CurrentUser.OpenSubKey("Software\OBTEREL\TaskReview2020\Profiles", True)
 
         Select Case sVersion
             Case "2016"
-                sPath2013 = "Software\OBTEREL\TaskReview\"
+                sOldPath = "Software\OBTEREL\TaskReview\"
 
             Case "2013"
-                sPath2013 = "Software\OBTEREL\TaskReview2013\"
+                sOldPath = "Software\OBTEREL\TaskReview2013\"
 
             Case "2011"
-                sPath2013 = "Software\OBTEREL\TaskReview2011\"
+                sOldPath = "Software\OBTEREL\TaskReview2011\"
 
         End Select
 
-        rkOld = Registry.CurrentUser.OpenSubKey(sPath2013 & "Profiles")
+        rkOld = Registry.CurrentUser.OpenSubKey(sOldPath & "Profiles")
 
         For Each sKey In rkOld.GetSubKeyNames
 
             rkPastSection = rkOld.OpenSubKey(sKey)
             rkNew.CreateSubKey(sKey).Close()
-            rkNewSect2 = rkNew.OpenSubKey(sKey, True)
+            rkNewSection = rkNew.OpenSubKey(sKey, True)
 
             For Each sSettingName In rkPastSection.GetValueNames
 
                 If sSettingName = "fldTemplateLocation" Then
 
-                    sPath2016 = System.Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\OBTEREL Tools\Task Review " & sVersion & "\Templates"
-                    sPath2016_x86 = System.Environment.GetFolderPath(Environment.SpecialFolder.ProgramFilesX86) & "\OBTEREL Tools\Task Review " & sVersion & "\Templates"
+                    sOldDefaultTemplates = System.Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\OBTEREL Tools\Task Review " & sVersion & "\Templates"
+                    sOldDefaultTemplates_x86 = System.Environment.GetFolderPath(Environment.SpecialFolder.ProgramFilesX86) & "\OBTEREL Tools\Task Review " & sVersion & "\Templates"
 
                     ' A template path equal to the old version's default install folder is
                     ' skipped, so the new version's default applies; any other path is carried
                     ' over.
-                    If rkPastSection.GetValue(sSettingName) <> sPath2016 And rkPastSection.GetValue(sSettingName) <> sPath2016_x86 Then
+                    If rkPastSection.GetValue(sSettingName) <> sOldDefaultTemplates And rkPastSection.GetValue(sSettingName) <> sOldDefaultTemplates_x86 Then
 
-                        rkNewSect2.SetValue("txtTemplateLoc", rkPastSection.GetValue(sSettingName))
+                        rkNewSection.SetValue("txtTemplateLoc", rkPastSection.GetValue(sSettingName))
 
                     End If
 
@@ -135,12 +135,12 @@ Module RegistryManip
 
                         End If
 
-                        rkNewSect2.SetValue(sSettingName, sVal)
+                        rkNewSection.SetValue(sSettingName, sVal)
 
 
                     Else
 
-                        rkNewSect2.SetValue(sSettingName, rkPastSection.GetValue(sSettingName))
+                        rkNewSection.SetValue(sSettingName, rkPastSection.GetValue(sSettingName))
 
                     End If
 
@@ -149,7 +149,7 @@ Module RegistryManip
             Next
 
             rkPastSection.Close()
-            rkNewSect2.Close()
+            rkNewSection.Close()
 
         Next
 
@@ -158,7 +158,7 @@ Module RegistryManip
 
         rkNew = Registry.CurrentUser.OpenSubKey("Software\OBTEREL\TaskReview2020\Options", True)
 
-        rkOld = Registry.CurrentUser.OpenSubKey(sPath2013 & "Options")
+        rkOld = Registry.CurrentUser.OpenSubKey(sOldPath & "Options")
 
         ' Options are copied as they are, without the 0/1 conversion, and replace any value with
         ' the same name.
@@ -172,7 +172,7 @@ Module RegistryManip
         rkOld.Close()
 
         rkPastSection = Nothing
-        rkNewSect2 = Nothing
+        rkNewSection = Nothing
         rkNew = Nothing
         rkOld = Nothing
 
