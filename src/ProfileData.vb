@@ -50,7 +50,7 @@ Public Class ProfileData
 
     Private mvarProfileName As String
 
-    Private EditMode As Boolean
+    Private mvarHasChanged As Boolean
 
     Private sCurrProfKey As String
 
@@ -91,7 +91,7 @@ Public Class ProfileData
         If optRptType = 1 Or optRptType = 0 And optSA <> 1 Then
             bValid = True
         Else
-            bValid = CBool(IsDate(txtLADate))
+            bValid = IsDate(txtLADate)
         End If
 
         Return bValid
@@ -200,7 +200,7 @@ Public Class ProfileData
         mvarfldTARThresh = RegistryManip.GetRegSetting(sCurrProfKey, "fldTARThresh", 0)
         mvarcbProgressType = RegistryManip.GetRegSetting(sCurrProfKey, "cbProgressType", "")
 
-        EditMode = False
+        mvarHasChanged = False
     End Sub
 
     Public Sub Save()
@@ -263,7 +263,7 @@ Public Class ProfileData
 
         ' Saving settings also makes this profile the default.
         MakeDefault()
-        EditMode = False
+        mvarHasChanged = False
     End Sub
 
     ''' <summary>
@@ -408,7 +408,7 @@ L0:
     ''' </summary>
     Public ReadOnly Property HasChanged() As Boolean
         Get
-            HasChanged = EditMode
+            HasChanged = mvarHasChanged
         End Get
     End Property
 
@@ -432,7 +432,7 @@ L0:
             ' The comparison ignores case, so a case-only change is stored but does not mark the
             ' profile as changed.
             If StrComp(value, mvarcbProgressType, CompareMethod.Text) <> 0 Then
-                EditMode = True
+                mvarHasChanged = True
             End If
 
             mvarcbProgressType = value
@@ -518,7 +518,7 @@ L0:
 
             ' The Integer is compared as text with the stored string, so 5 and "5" count as equal.
             If StrComp(value, mvarfldTARThresh, CompareMethod.Text) <> 0 Then
-                EditMode = True
+                mvarHasChanged = True
             End If
 
             mvarfldTARThresh = value
@@ -534,7 +534,7 @@ L0:
         Set(ByVal value As String)
 
             If StrComp(value, mvarcbCamPercField, CompareMethod.Text) <> 0 Then
-                EditMode = True
+                mvarHasChanged = True
             End If
 
             mvarcbCamPercField = value
@@ -549,7 +549,7 @@ L0:
         Set(ByVal value As Integer)
 
             If StrComp(value, mvartxtThreshold, CompareMethod.Text) <> 0 Then
-                EditMode = True
+                mvarHasChanged = True
             End If
 
             mvartxtThreshold = value
@@ -563,7 +563,7 @@ L0:
         Set(ByVal value As String)
 
             If StrComp(value, mvarcbEmptyNumberField, CompareMethod.Text) <> 0 Then
-                EditMode = True
+                mvarHasChanged = True
             End If
 
             mvarcbEmptyNumberField = value
@@ -578,7 +578,7 @@ L0:
         Set(ByVal value As String)
 
             If StrComp(value, mvarcbEmptyTextField, CompareMethod.Text) <> 0 Then
-                EditMode = True
+                mvarHasChanged = True
             End If
 
             mvarcbEmptyTextField = value
@@ -593,7 +593,7 @@ L0:
         Set(ByVal value As String)
 
             If StrComp(value, mvarcbFloatField, CompareMethod.Text) <> 0 Then
-                EditMode = True
+                mvarHasChanged = True
             End If
 
             mvarcbFloatField = value
@@ -608,7 +608,7 @@ L0:
         Set(ByVal value As String)
 
             If StrComp(value, mvarcbIPTField, CompareMethod.Text) <> 0 Then
-                EditMode = True
+                mvarHasChanged = True
             End If
 
             mvarcbIPTField = value
@@ -623,7 +623,7 @@ L0:
         Set(ByVal value As String)
 
             If StrComp(value, mvarcbTargetField, CompareMethod.Text) <> 0 Then
-                EditMode = True
+                mvarHasChanged = True
             End If
 
             mvarcbTargetField = value
@@ -638,7 +638,7 @@ L0:
         Set(ByVal value As String)
 
             If StrComp(value, mvarcbMSIDField, CompareMethod.Text) <> 0 Then
-                EditMode = True
+                mvarHasChanged = True
             End If
 
             mvarcbMSIDField = value
@@ -656,7 +656,7 @@ L0:
             ' Compared before the trailing slash is removed, so "C:\Reports\" against a stored
             ' "C:\Reports" still counts as a change.
             If StrComp(value, mvartxtSVLoc, CompareMethod.Text) <> 0 Then
-                EditMode = True
+                mvarHasChanged = True
             End If
 
             mvartxtSVLoc = value
@@ -678,7 +678,7 @@ L0:
             Dim fChar As String
 
             If StrComp(value, mvartxtTemplateLoc, CompareMethod.Text) <> 0 Then
-                EditMode = True
+                mvarHasChanged = True
             End If
 
             mvartxtTemplateLoc = value
