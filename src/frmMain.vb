@@ -236,13 +236,13 @@ Error_Handler:
     ''' the last one in enumeration order wins.
     ''' </summary>
     Private Function isMilesProInstalled() As Boolean
-        Dim st As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Classes")
+        Dim rkClasses As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Classes")
 
         '10/9/13 - This function was failing on some systems. It was modified to
         'reflect the version number of Milestone Prof.
         isMilesProInstalled = False
         sMilesVersion = "NA"
-        For Each s In st.GetSubKeyNames
+        For Each s In rkClasses.GetSubKeyNames
 
             If LCase(s) = "milestones" Then
                 isMilesProInstalled = True
@@ -268,7 +268,7 @@ Error_Handler:
             End Select
         Next
 
-        st.Close()
+        rkClasses.Close()
 
         ' Installed but with none of the listed extensions counts as too old; the function still
         ' returns True, so the caller tells the user the version is too old.
@@ -553,11 +553,9 @@ Error_Handler:
     ''' report type is set here.
     ''' </summary>
     Private Sub rbtnSlippedActs_CheckedChanged(sender As Object, e As EventArgs) Handles rbtnSlippedActs.CheckedChanged
-        Dim rbtn As RadioButton = Nothing
         grpSubSlippedAct.Enabled = rbtnSlippedActs.Checked
-        rbtn = CType(grpSubSlippedAct.Controls("rbtnStatDate"), RadioButton)
-        If rbtnSlippedActs.Checked And rbtn.Checked Then SetReportType(rbtn.Tag)
-        rbtn.Checked = True
+        If rbtnSlippedActs.Checked And rbtnStatDate.Checked Then SetReportType(rbtnStatDate.Tag)
+        rbtnStatDate.Checked = True
     End Sub
 
     Private Sub DocumentationToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DocumentationToolStripMenuItem.Click
@@ -578,7 +576,7 @@ Error_Handler:
 
         sUpdatePath = "https://www.vendor-site.example/" & sUpdatePage
 
-        If MsgBox("An update for your product is available for download." & vbNewLine & vbNewLine & "Would you like to visit the download website now?", vbQuestion + vbYesNo, "OBTEREL Task Review 2020") = vbYes Then
+        If MsgBox("An update for your product is available for download." & vbNewLine & vbNewLine & "Would you like to visit the download website now?", vbQuestion + vbYesNo, APPTITLE) = vbYes Then
             Process.Start(sUpdatePath)
         End If
         ' Cleared whether the user answers Yes or No.
@@ -685,6 +683,7 @@ Error_Handler:
         Dim dStatus As Date
         Dim dLA As Date
         Dim dFinish As Date
+        Dim sStart As String
         Dim sBaseline As String
         Dim sActual As String
         Dim sIPT As String
@@ -800,8 +799,8 @@ Error_Handler:
                         Case 2 'slipped including look ahead
 710:                        bPick = IsDate(sBaseline) AndAlso CDate(sBaseline) <= dLA And dFinish > CDate(sBaseline)
                         Case 3 'look ahead
-720:                        sA = oTask.GetField(iStartID)
-730:                        bPick = (CDate(sA) >= dStatus And CDate(sA) <= dLA) Or (dFinish >= dStatus And dFinish <= dLA)
+720:                        sStart = oTask.GetField(iStartID)
+730:                        bPick = (CDate(sStart) >= dStatus And CDate(sStart) <= dLA) Or (dFinish >= dStatus And dFinish <= dLA)
                         Case 5 'interfaces
 740:                        bPick = dFinish <= dLA And sHandoffs <> ""
                         Case 6 'tasks at risk
